@@ -43,8 +43,11 @@ namespace ConfigLib
             Settings settings;
             System.Xml.Serialization.XmlSerializer xmlSer = new System.Xml.Serialization.XmlSerializer(typeof(ConfigLib.Settings));
             stream = System.IO.File.Open(fileName, System.IO.FileMode.Open, FileAccess.Read);
-            settings = (Settings)xmlSer.Deserialize(stream);
-            stream.Close();
+            try {
+                settings = (Settings)xmlSer.Deserialize(stream);
+            } finally {
+                stream.Close();
+            }
             return settings;
         }
 
