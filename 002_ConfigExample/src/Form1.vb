@@ -93,4 +93,8 @@ Partial Public Class Form1
         frmImages.ShowDialog()
         Me.Close()
     End Sub
+
+    Private Sub cancelButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cancelButton.Click
+        Me.Close()
+    End Sub
 End Class
