@@ -18,18 +18,31 @@ Partial Public Class Form2
     End Sub
 
     Private Sub loadButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles loadButton.Click
-        Dim ofd As New OpenFileDialog
-        If ofd.ShowDialog = DialogResult.OK Then
-            selectedPicture.Image = New Bitmap(ofd.FileName)
-            ' Stored only after the bitmap loads, so a failed open keeps the old path.
-            Globals.Settings.ImageForm.PicturePath = ofd.FileName
-        End If
+        Using ofd As New OpenFileDialog
+            If ofd.ShowDialog = DialogResult.OK Then
+                Dim oldImage As Image = selectedPicture.Image
+                Try
+                    selectedPicture.Image = New Bitmap(ofd.FileName)
+                Catch ex As Exception
+                    ' A file that is no image keeps the old picture.
+                    Return
+                End Try
+                ' Stored only after the bitmap loads, so a failed open keeps the old path.
+                Globals.Settings.ImageForm.PicturePath = ofd.FileName
+                ' Releases the old picture and its file.
+                If oldImage IsNot Nothing Then oldImage.Dispose()
+            End If
+        End Using
     End Sub
 
     Public Sub FormFromSettings()
         With Globals.Settings.ImageForm
             If .PicturePath <> String.Empty Then
-                selectedPicture.Image = New Bitmap(Globals.Settings.ImageForm.PicturePath)
+                ' A picture that is gone or no longer an image leaves the box empty.
+                Try
+                    selectedPicture.Image = New Bitmap(Globals.Settings.ImageForm.PicturePath)
+                Catch ex As Exception
+                End Try
             End If
             ' Zero or negative values leave the designer's size and position.
             If .Height > 0 Then

@@ -109,6 +109,16 @@ Public Class FormTests
         Assert.Equal(New Rectangle(30, 40, 500, 400), images.Bounds)
         images.Close()
 
+        ' A picture deleted since it was saved leaves the box empty; the bounds still apply.
+        settings.ImageForm.PicturePath = Path.Combine(folder, "deleted.png")
+        manager.Save(settings, fileName)
+        Shown().Close()
+        images = New Form2
+        images.Show()
+        Assert.Null(CType(images.Controls("selectedPicture"), PictureBox).Image)
+        Assert.Equal(New Rectangle(30, 40, 500, 400), images.Bounds)
+        images.Close()
+
         manager.Save(New ConfigLib.Settings, fileName)
         Shown().Close()
         images = New Form2
@@ -119,5 +129,43 @@ Public Class FormTests
         Assert.Null(CType(images.Controls("selectedPicture"), PictureBox).Image)
         Assert.Equal(designerSize, images.Size)
         images.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Answers Mono's next file dialog with the chosen file, as a user types its name and presses Open.
+    ''' </summary>
+    Private Shared Sub ChooseInFileDialog(ByVal chosen As String)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   Dim dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Text = "Open")
+                                   If dialog Is Nothing Then Return
+                                   timer.Stop()
+                                   Dim label As Control = dialog.Controls.Cast(Of Control)().First(Function(c) c.Text = "File name:")
+                                   dialog.Controls.OfType(Of ComboBox)().First(Function(c) c.Top = label.Top).Text = chosen
+                                   CType(dialog.Controls.Cast(Of Control)().First(Function(c) c.Text = "Open"), Button).PerformClick()
+                               End Sub
+        timer.Start()
+    End Sub
+
+    <Fact>
+    Public Sub Form2LoadButtonShowsAndKeepsTheChosenPicture_AndAFileThatIsNoImageChangesNothing()
+        Dim picture As String = Path.Combine(folder, "picture.png")
+        Using image As New Bitmap(8, 6)
+            image.Save(picture, Imaging.ImageFormat.Png)
+        End Using
+        Dim notes As String = Path.Combine(folder, "notes.txt")
+        File.WriteAllText(notes, "not an image")
+        Dim form As Form1 = Shown()
+        Dim images As New Form2
+        images.Show()
+        Dim loadButton As Button = CType(images.Controls("loadButton"), Button)
+        ChooseInFileDialog(picture)
+        loadButton.PerformClick()
+        ChooseInFileDialog(notes)
+        loadButton.PerformClick()
+        Assert.Equal(New Size(8, 6), CType(images.Controls("selectedPicture"), PictureBox).Image.Size)
+        images.Close()
+        form.Close()
+        Assert.Equal(picture, manager.Load(fileName).ImageForm.PicturePath)
     End Sub
 End Class
