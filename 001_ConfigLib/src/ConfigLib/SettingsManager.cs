@@ -56,7 +56,7 @@ namespace ConfigLib
         /// </summary>
         public string GetSpecialFolder(string folderID)
         {
-            Environment.SpecialFolder folderEnum = (Environment.SpecialFolder)(Microsoft.VisualBasic.CompilerServices.Conversions.ToInteger(System.Enum.Parse(typeof(Environment.SpecialFolder), folderID)));
+            Environment.SpecialFolder folderEnum = (Environment.SpecialFolder)System.Enum.Parse(typeof(Environment.SpecialFolder), folderID);
             return Environment.GetFolderPath(folderEnum);
         }
 
